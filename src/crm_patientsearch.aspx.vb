@@ -110,6 +110,19 @@ Partial Class CRM_PatientSearch
     End Sub
 
 
+    Protected Sub grdPatients_PageIndexChanging(ByVal sender As Object, ByVal e As GridViewPageEventArgs) Handles grdPatients.PageIndexChanging
+        grdPatients.PageIndex = e.NewPageIndex
+        SearchPatient()
+    End Sub
+
+    Protected Sub btnClear_ServerClick(sender As Object, e As EventArgs) Handles btnClear.ServerClick
+        For Each box As HtmlControls.HtmlInputText In {txtSearchPatientID, txtSearchMobile, txtSearchFullName, txtSearchGender, txtSearchDOB, txtSearchEmail, txtSearchNationality}
+            box.Value = ""
+        Next
+        grdPatients.DataSource = Nothing
+        grdPatients.DataBind()
+    End Sub
+
     Protected Sub grdPatients_RowCommand(ByVal sender As Object, ByVal e As GridViewCommandEventArgs) Handles grdPatients.RowCommand
         If e.CommandName = "SelectItem" Then
             ' Remembered so that a later load of the page can reopen this patient's preview.
