@@ -1,12 +1,6 @@
 ''' <summary>Jobs 5 and 9: the grid's pager and Clear Search.</summary>
 Public Class PagingAndClearTests
-    Private ReadOnly _page As New SitePage
-
-    Public Sub New()
-        SitePage.ResetPatients()
-        _page.SignIn()
-        _page.Open()
-    End Sub
+    Private ReadOnly _page As SitePage = SitePage.OpenWithTestPatients()
 
     <Fact>
     Public Sub Pager_MovesToTheRestOfTheSameSearch()

@@ -1,12 +1,6 @@
 ''' <summary>Jobs 3 and 4: the search and what it tells the user.</summary>
 Public Class SearchTests
-    Private ReadOnly _page As New SitePage
-
-    Public Sub New()
-        SitePage.ResetPatients()
-        _page.SignIn()
-        _page.Open()
-    End Sub
+    Private ReadOnly _page As SitePage = SitePage.OpenWithTestPatients()
 
     <Fact>
     Public Sub Name_IsFoundAnywhereInTheField_InAnyCase()

@@ -1,11 +1,6 @@
 ''' <summary>Jobs 6, 7 and 8: selecting a patient, and opening the page again by Mode.</summary>
 Public Class SelectTests
-    Private ReadOnly _page As New SitePage
-
-    Public Sub New()
-        SitePage.ResetPatients()
-        _page.SignIn()
-    End Sub
+    Private ReadOnly _page As SitePage = SitePage.OpenWithTestPatients()
 
     ''' <summary>Opens the page in the mode, finds patient 0000990002 and clicks its Select image.</summary>
     Private Sub SelectPatient(ByVal mode As String)

@@ -97,12 +97,19 @@ Public Class SitePage
         End Using
     End Function
 
-    ''' <summary>The tests' own patients, numbered 00009900xx and 00009901xx, put in anew.</summary>
-    Public Shared Sub ResetPatients()
+    ''' <summary>
+    ''' A signed-in page, open in PatientSearch mode, with the tests' own patients (numbered
+    ''' 00009900xx and 00009901xx) put in anew.
+    ''' </summary>
+    Public Shared Function OpenWithTestPatients() As SitePage
         Sql("DELETE FROM patient WHERE ptno LIKE '000099%';" &
             "INSERT INTO patient VALUES ('0000990001', 'Amal Quenby', 'F', '1911-11-11', '+9665011101', 'amal.quenby@example.com', 'Omani')," &
             "('0000990002', 'Basil Quenby', 'M', '1985-01-02', '+9665022202', 'basil.quenby@example.com', 'Indian')," &
             "('0000990003', 'Carla Other', 'F', '1985-01-02', '+9665033303', 'carla@example.com', 'Omani');" &
             "INSERT INTO patient SELECT '00009901' || lpad(g::text, 2, '0'), 'Paged Patient ' || g, 'M', '2000-01-01', NULL, NULL, 'Pagerland' FROM generate_series(1, 12) g")
-    End Sub
+        Dim page As New SitePage
+        page.SignIn()
+        page.Open()
+        Return page
+    End Function
 End Class
