@@ -1,10 +1,13 @@
-// The CRM's common page script: the message box and the key filters of the search boxes.
+// The CRM's common page script: the message dialog and the key filters of the search boxes.
 // A filter returns false for a key that its box does not take; control keys (charCode 0,
 // Enter, Backspace) always pass.
 
-// Shows a message to the user in the page's #divMessage.
+// Shows a message to the user in a jQuery UI dialog under its title, held in the page's
+// #divMessage; OK closes it.
 function ShowError(title, message) {
-    $('#divMessage').empty().append($('<b>').text(title + ': '), document.createTextNode(message)).show();
+    $('#divMessage').text(message).dialog({
+        title: title, modal: true, buttons: { OK: function () { $(this).dialog('close'); } }
+    });
 }
 
 // Letters, digits and spaces (patient ID, name, M/F).
