@@ -32,7 +32,7 @@ Partial Class CRM_PatientSearch
             End If
             Dim dtHisPath As DataTable = New Domain.CrmBLL().gethispath()
             ' Assumes the path query returns at least one row.
-            hdnHisPath.Value = dtHisPath(0)("HOC_HMSSPATH")
+            hdnHisPath.Value = dtHisPath.Rows(0)("HOC_HMSSPATH")
         Else
             PtsearchMode = Request("Mode")
         End If
@@ -106,6 +106,7 @@ Partial Class CRM_PatientSearch
             SearchListDiv.Style("Display") = "block"
         Catch ex As Exception
             dt.Dispose()
+            _genFun.RunScript(Me, "ShowError('Error','Patient search failed');", True)
         End Try
     End Sub
 
