@@ -53,7 +53,6 @@ Partial Class CRM_PatientSearch
         Dim Ct As New Core.Criteria
         Dim SDate As Date
         Dim dt As New DataTable
-        Dim _genFun As New GenFunction
         Try
             Ct.Clear()
             ' The grid is cleared first, so an empty, rejected or failed search never shows
@@ -61,8 +60,7 @@ Partial Class CRM_PatientSearch
             grdPatients.DataSource = Nothing
             grdPatients.DataBind()
             If txtSearchPatientID.Value.Trim.Length > 0 Then
-                Dim _ptBll As New Domain.PatientBLL()
-                txtSearchPatientID.Value = _ptBll.PatientNumberConvert(txtSearchPatientID.Value.Trim())
+                txtSearchPatientID.Value = Bll.PatientNumberConvert(txtSearchPatientID.Value.Trim())
                 ' Sends the converted number back to the browser box as well.
                 _genFun.RunScript(Me, "$('#txtSearchPatientID').val('" & System.Web.HttpUtility.JavaScriptStringEncode(txtSearchPatientID.Value) & "');", True)
                 Ct.Add("PtNo", "=", txtSearchPatientID.Value.Trim, "AND")
