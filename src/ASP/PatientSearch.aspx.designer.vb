@@ -397,36 +397,25 @@ Public Class crm_patientsearch_aspx
     End Function
 
     Private Sub BuildSearchPanelContent(ByVal container As Control)
-        Dim patientIdBox, mobileBox, fullNameBox, genderBox, dobBox, emailBox, nationalityBox As HtmlInputText
-        Dim searchButton, clearButton As HtmlButton
         Dim parser As IParserAccessor = container
         parser.AddParsedSubObject(New LiteralControl(vbCrLf & "                        "))
-        patientIdBox = BuildTxtSearchPatientID()
-        parser.AddParsedSubObject(patientIdBox)
+        parser.AddParsedSubObject(BuildTxtSearchPatientID())
         parser.AddParsedSubObject(New LiteralControl(vbCrLf & "                        "))
-        mobileBox = BuildTxtSearchMobile()
-        parser.AddParsedSubObject(mobileBox)
+        parser.AddParsedSubObject(BuildTxtSearchMobile())
         parser.AddParsedSubObject(New LiteralControl(vbCrLf & "                      " & vbCrLf & "                        "))
-        fullNameBox = BuildTxtSearchFullName()
-        parser.AddParsedSubObject(fullNameBox)
+        parser.AddParsedSubObject(BuildTxtSearchFullName())
         parser.AddParsedSubObject(New LiteralControl(vbCrLf & "                        "))
-        genderBox = BuildTxtSearchGender()
-        parser.AddParsedSubObject(genderBox)
+        parser.AddParsedSubObject(BuildTxtSearchGender())
         parser.AddParsedSubObject(New LiteralControl(vbCrLf & "                        <br />" & vbCrLf & "                        "))
-        dobBox = BuildTxtSearchDOB()
-        parser.AddParsedSubObject(dobBox)
+        parser.AddParsedSubObject(BuildTxtSearchDOB())
         parser.AddParsedSubObject(New LiteralControl(vbCrLf & "                        "))
-        emailBox = BuildTxtSearchEmail()
-        parser.AddParsedSubObject(emailBox)
+        parser.AddParsedSubObject(BuildTxtSearchEmail())
         parser.AddParsedSubObject(New LiteralControl(vbCrLf & "                        "))
-        nationalityBox = BuildTxtSearchNationality()
-        parser.AddParsedSubObject(nationalityBox)
+        parser.AddParsedSubObject(BuildTxtSearchNationality())
         parser.AddParsedSubObject(New LiteralControl(vbCrLf & "                        "))
-        searchButton = BuildBtnSearch()
-        parser.AddParsedSubObject(searchButton)
+        parser.AddParsedSubObject(BuildBtnSearch())
         parser.AddParsedSubObject(New LiteralControl(vbCrLf & "                        "))
-        clearButton = BuildBtnClear()
-        parser.AddParsedSubObject(clearButton)
+        parser.AddParsedSubObject(BuildBtnClear())
         parser.AddParsedSubObject(New LiteralControl(vbCrLf & "                    "))
     End Sub
 
@@ -442,11 +431,9 @@ Public Class crm_patientsearch_aspx
         Dim division As New HtmlGenericControl("div")
         AppSearch = division
         division.ID = "AppSearch"
-        Dim panel As UpdatePanel
         Dim parser As IParserAccessor = division
         parser.AddParsedSubObject(New LiteralControl(vbCrLf & "                "))
-        panel = BuildUpdatePanel1()
-        parser.AddParsedSubObject(panel)
+        parser.AddParsedSubObject(BuildUpdatePanel1())
         parser.AddParsedSubObject(New LiteralControl(vbCrLf & "            "))
         Return division
     End Function
@@ -505,16 +492,13 @@ Public Class crm_patientsearch_aspx
 
     Public Sub SelectButton_DataBinding(ByVal sender As Object, ByVal e As EventArgs)
         Dim button As ImageButton = CType(sender, ImageButton)
-        Dim container As IDataItemContainer = CType(button.BindingContainer, IDataItemContainer)
-        button.CommandArgument = Convert.ToString(DataBinder.Eval(container, "DataItem.PtNo"), CultureInfo.CurrentCulture)
+        button.CommandArgument = Convert.ToString(DataBinder.Eval(button.BindingContainer, "DataItem.PtNo"), CultureInfo.CurrentCulture)
     End Sub
 
     Private Sub BuildSelectTemplate(ByVal container As Control)
-        Dim button As ImageButton
         Dim parser As IParserAccessor = container
         parser.AddParsedSubObject(New LiteralControl(vbCrLf & "                                            "))
-        button = BuildSelectButton()
-        parser.AddParsedSubObject(button)
+        parser.AddParsedSubObject(BuildSelectButton())
         parser.AddParsedSubObject(New LiteralControl(vbCrLf & "                                        "))
     End Sub
 
@@ -601,22 +585,14 @@ Public Class crm_patientsearch_aspx
     End Function
 
     Private Sub BuildPatientsColumns(ByVal columns As DataControlFieldCollection)
-        Dim selectField As TemplateField = BuildSelectField()
-        columns.Add(selectField)
-        Dim ptNoField As BoundField = BuildPtNoField()
-        columns.Add(ptNoField)
-        Dim fullNameField As BoundField = BuildPtFullNameField()
-        columns.Add(fullNameField)
-        Dim genderField As BoundField = BuildPtGenderField()
-        columns.Add(genderField)
-        Dim ageField As BoundField = BuildPtAgeField()
-        columns.Add(ageField)
-        Dim mobileField As BoundField = BuildPtMobileField()
-        columns.Add(mobileField)
-        Dim emailField As BoundField = BuildPtEmailField()
-        columns.Add(emailField)
-        Dim nationalityField As BoundField = BuildPtNationalityField()
-        columns.Add(nationalityField)
+        columns.Add(BuildSelectField())
+        columns.Add(BuildPtNoField())
+        columns.Add(BuildPtFullNameField())
+        columns.Add(BuildPtGenderField())
+        columns.Add(BuildPtAgeField())
+        columns.Add(BuildPtMobileField())
+        columns.Add(BuildPtEmailField())
+        columns.Add(BuildPtNationalityField())
     End Sub
 
     Private Function BuildGrdPatients() As GridView
@@ -645,11 +621,9 @@ Public Class crm_patientsearch_aspx
         division.TemplateControl = Me
         division.ID = "SearchListDiv"
         CType(division, IAttributeAccessor).SetAttribute("style", "display: none")
-        Dim grid As GridView
         Dim parser As IParserAccessor = division
         parser.AddParsedSubObject(New LiteralControl(vbCrLf & "                        <div id=""divPatientGrid"" style=""overflow: auto; width: 100%; height: 405px; padding: 0px"">" & vbCrLf & "                          " & vbCrLf & "                            "))
-        grid = BuildGrdPatients()
-        parser.AddParsedSubObject(grid)
+        parser.AddParsedSubObject(BuildGrdPatients())
         parser.AddParsedSubObject(New LiteralControl(vbCrLf & "                        </div>" & vbCrLf & "                    "))
         Return division
     End Function
@@ -735,18 +709,12 @@ Public Class crm_patientsearch_aspx
     End Function
 
     Private Sub BuildHistoryColumns(ByVal columns As DataControlFieldCollection)
-        Dim appointmentDateField As BoundField = BuildAppointmentDateField()
-        columns.Add(appointmentDateField)
-        Dim doctorNameField As BoundField = BuildDoctorNameField()
-        columns.Add(doctorNameField)
-        Dim currentStatusField As BoundField = BuildCurrentStatusField()
-        columns.Add(currentStatusField)
-        Dim remarksField As BoundField = BuildRemarksField()
-        columns.Add(remarksField)
-        Dim returnValueField As BoundField = BuildReturnValueField()
-        columns.Add(returnValueField)
-        Dim appStatusField As BoundField = BuildAppStatusField()
-        columns.Add(appStatusField)
+        columns.Add(BuildAppointmentDateField())
+        columns.Add(BuildDoctorNameField())
+        columns.Add(BuildCurrentStatusField())
+        columns.Add(BuildRemarksField())
+        columns.Add(BuildReturnValueField())
+        columns.Add(BuildAppStatusField())
     End Sub
 
     Private Function BuildAppHistoryGrid() As GridView
@@ -776,24 +744,19 @@ Public Class crm_patientsearch_aspx
         division.ID = "AppHistoryDiv"
         CType(division, IAttributeAccessor).SetAttribute("style", "width: 98%; height: 114px; padding: 5px;")
         division.Visible = False
-        Dim grid As GridView
         Dim parser As IParserAccessor = division
         parser.AddParsedSubObject(New LiteralControl(vbCrLf & "                        <div>" & vbCrLf & "                            "))
-        grid = BuildAppHistoryGrid()
-        parser.AddParsedSubObject(grid)
+        parser.AddParsedSubObject(BuildAppHistoryGrid())
         parser.AddParsedSubObject(New LiteralControl(vbCrLf & "                        </div>" & vbCrLf & "                    "))
         Return division
     End Function
 
     Private Sub BuildResultsPanelContent(ByVal container As Control)
-        Dim searchList, history As HtmlGenericControl
         Dim parser As IParserAccessor = container
         parser.AddParsedSubObject(New LiteralControl(vbCrLf & "                    "))
-        searchList = BuildSearchListDiv()
-        parser.AddParsedSubObject(searchList)
+        parser.AddParsedSubObject(BuildSearchListDiv())
         parser.AddParsedSubObject(New LiteralControl(vbCrLf & "               " & vbCrLf & "                    "))
-        history = BuildAppHistoryDiv()
-        parser.AddParsedSubObject(history)
+        parser.AddParsedSubObject(BuildAppHistoryDiv())
         parser.AddParsedSubObject(New LiteralControl(vbCrLf & "                 " & vbCrLf & "                "))
     End Sub
 
@@ -812,10 +775,8 @@ Public Class crm_patientsearch_aspx
     End Function
 
     Private Sub BuildResultsTriggers(ByVal triggers As UpdatePanelTriggerCollection)
-        Dim searchTrigger As AsyncPostBackTrigger = BuildSearchTrigger()
-        triggers.Add(searchTrigger)
-        Dim clearTrigger As AsyncPostBackTrigger = BuildClearTrigger()
-        triggers.Add(clearTrigger)
+        triggers.Add(BuildSearchTrigger())
+        triggers.Add(BuildClearTrigger())
     End Sub
 
     Private Function BuildUpdatePanel2() As UpdatePanel
@@ -832,23 +793,15 @@ Public Class crm_patientsearch_aspx
         PatientSelect = form
         form.ID = "PatientSelect"
         form.Name = "PatientSelect"
-        Dim manager As ScriptManager
-        Dim searchArea As HtmlGenericControl
-        Dim progress As UpdateProgress
-        Dim panel As UpdatePanel
         Dim parser As IParserAccessor = form
         parser.AddParsedSubObject(New LiteralControl(vbCrLf & "        "))
-        manager = BuildScriptManager2()
-        parser.AddParsedSubObject(manager)
+        parser.AddParsedSubObject(BuildScriptManager2())
         parser.AddParsedSubObject(New LiteralControl(vbCrLf & "        <div style=""width: 98%;  margin-left: 5px;"" id=""AppLeftDiv"">" & vbCrLf & "            "))
-        searchArea = BuildAppSearch()
-        parser.AddParsedSubObject(searchArea)
+        parser.AddParsedSubObject(BuildAppSearch())
         parser.AddParsedSubObject(New LiteralControl(vbCrLf & "            "))
-        progress = BuildDivLoadMessage()
-        parser.AddParsedSubObject(progress)
+        parser.AddParsedSubObject(BuildDivLoadMessage())
         parser.AddParsedSubObject(New LiteralControl(vbCrLf & "            <div id=""divMessage"" class=""divNormalMessage"" style=""display: none; width: 97%;"">" & vbCrLf & "            </div>" & vbCrLf & "            "))
-        panel = BuildUpdatePanel2()
-        parser.AddParsedSubObject(panel)
+        parser.AddParsedSubObject(BuildUpdatePanel2())
         parser.AddParsedSubObject(New LiteralControl(vbCrLf & "        </div>" & vbCrLf & "        "))
         Return form
     End Function
@@ -865,16 +818,11 @@ Public Class crm_patientsearch_aspx
     Private Sub BuildControlTree(ByVal target As crm_patientsearch_aspx)
         target.Title = ""
         InitializeCulture()
-        Dim header As DataBoundLiteralControl = BuildHeaderLiteral()
-        Dim form As HtmlForm
-        Dim hidden As HtmlInputHidden
         Dim parser As IParserAccessor = target
-        parser.AddParsedSubObject(header)
-        form = BuildPatientSelect()
-        parser.AddParsedSubObject(form)
+        parser.AddParsedSubObject(BuildHeaderLiteral())
+        parser.AddParsedSubObject(BuildPatientSelect())
         parser.AddParsedSubObject(New LiteralControl(vbCrLf & "    </div>" & vbCrLf & "    "))
-        hidden = BuildHdnHisPath()
-        parser.AddParsedSubObject(hidden)
+        parser.AddParsedSubObject(BuildHdnHisPath())
         parser.AddParsedSubObject(New LiteralControl(vbCrLf & "</body>" & vbCrLf & "</html>" & vbCrLf & vbCrLf))
     End Sub
 
